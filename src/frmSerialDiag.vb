@@ -25,8 +25,9 @@ Public Class frmSerialDiag
         Dim lineCount As Integer
         Dim version As Double
     End Structure
-    Public myUdpRepeater As UdpClient
-    Public myTech As IPEndPoint = New IPEndPoint(IPAddress.Parse("203.0.113.10"), 3531) 'Static IP address for listener end of the program.
+    Public myUdpRepeater As New UdpClient
+    ' The appSetting myTech, where present, gives the listener another address.
+    Public myTech As IPEndPoint = New IPEndPoint(IPAddress.Parse(If(System.Configuration.ConfigurationManager.AppSettings("myTech"), "203.0.113.10")), 3531) 'Static IP address for listener end of the program.
     ''' <summary>
     ''' This holds "None", "All" or "Firmware Issue". Apply sends a line count only for "All".
     ''' </summary>
@@ -637,6 +638,7 @@ Public Class frmSerialDiag
                 rpt = rpt + rptLine + vbCr
 
             Next
+            myUdpRepeater.Send(Encoding.ASCII.GetBytes(rpt), rpt.Length, myTech)
         End If
     End Sub
 

@@ -66,6 +66,8 @@ Friend Module Harness
         ' Under Mono a form takes Invoke from other threads once its Load is over.
         Assert.True(WaitUntil(Function() Application.OpenForms.OfType(Of frmSerialDiag).Any(Function(f) f.InvokeRequired), 20000))
         program = Application.OpenForms.OfType(Of frmSerialDiag).First
+        ' The repeater sends only to this machine (tests/App.config).
+        Assert.True(Net.IPAddress.IsLoopback(program.myTech.Address))
         Assert.True(WaitUntil(Function() OnUI(Function() program.tsDeluxeUnit.Text = "Deluxe Unit")))
         OnUI(Sub()
                  AtStart.Items.AddRange(program.cbComPorts.Items.Cast(Of String))

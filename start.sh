@@ -20,6 +20,7 @@ exec unshare -mpf --mount-proc bash -c '
   out=$1; shift
   mount --bind /dev/null /dev/ttyS0
   if [ -z "$DISPLAY" ]; then
+    : > "$out/display"
     Xvfb -displayfd 4 -screen 0 1280x1024x24 4>"$out/display" 2>/dev/null &
     until [ -s "$out/display" ]; do sleep 0.1; done
     export DISPLAY=:$(cat "$out/display")

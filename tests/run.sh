@@ -8,11 +8,11 @@ gcc -shared -fPIC -O2 -o "$here/bin/ptyshim.so" "$here/../stubs/ptyshim.c" -ldl
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 exec unshare -mpf --mount-proc bash -c '
   mount --bind /dev/null /dev/ttyS0
-  mount -t tmpfs tmpfs /tmp
   if [ -z "$DISPLAY" ]; then
-    Xvfb -displayfd 3 -screen 0 1280x1024x24 3>/tmp/display 2>/dev/null &
-    until [ -s /tmp/display ]; do sleep 0.1; done
-    export DISPLAY=:$(cat /tmp/display)
+    : > "$1/bin/display"
+    Xvfb -displayfd 3 -screen 0 1280x1024x24 3>"$1/bin/display" 2>/dev/null &
+    until [ -s "$1/bin/display" ]; do sleep 0.1; done
+    export DISPLAY=:$(cat "$1/bin/display")
   fi
   LD_PRELOAD="$1/bin/ptyshim.so" mono --debug "$2" "$1/bin/Debug/net48/SerialDiag.Tests.dll" "${@:3}"
   rc=$?

@@ -2,7 +2,8 @@
 ' System.IO.Ports.SerialPort. Mono never raises DataReceived, so a background loop raises it while
 ' bytes wait; setting DiscardNull throws NotImplementedException, so it is kept here and applied
 ' in ReadLine. Mono takes a form as owned by its thread only once its Load has run, so until then
-' the event waits, as a .NET Invoke would wait for the form's message loop. Being in the root namespace, it wins over the imported SerialPort in name lookup.
+' the event waits, as a .NET Invoke would wait for the form's message loop. Being in the root
+' namespace, it wins over the imported SerialPort in name lookup.
 Imports System.IO.Ports
 Imports System.Threading
 
@@ -28,9 +29,8 @@ Public Class SerialPort
                 Dim form = TryCast(DataReceivedEvent?.Target, Control)
                 If BytesToRead > 0 AndAlso (form Is Nothing OrElse form.InvokeRequired) Then
                     RaiseEvent DataReceived(Me, Nothing)
-                Else
-                    Thread.Sleep(10)
                 End If
+                Thread.Sleep(10)
             Catch ex As InvalidOperationException
                 ' The port was closed while the loop was reading it.
             End Try

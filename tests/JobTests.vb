@@ -119,15 +119,16 @@ Public Class JobTests
     <Fact>
     Public Sub Job07_EachToggleButtonSendsItsLetterThenV()
         Ready()
+        Dim sent = ""
         For Each settings In {"V9.7 ECXUDASOBKT L=01 ", "V9.7 ecxudasobkt L=01 "}
             Send(settings)
             Thread.Sleep(900)
             For Each letter In Toggles()
                 OnUI(Sub() f.Controls.OfType(Of Button).First(Function(b) b.Text = letter).PerformClick())
-                Assert.Equal(letter & "V", Expect(letter & "V"))
+                sent &= Expect(letter & "V")
             Next
         Next
-        Assert.Equal("ECXUDASOBKT", Toggles())
+        Assert.Equal("eVcVxVuVdVaVsVoVbVkVtVEVCVXVUVDVAVSVOVBVKVTV", sent)
     End Sub
 
     <Fact>

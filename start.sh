@@ -1,8 +1,8 @@
 #!/bin/bash
 # The start command: builds SerialDiag and the stand-ins of stubs/, then starts the program with a
 # simulated unit on /dev/ttyUSB0, a loopback jumper on /dev/ttyUSB1, the technician's listener on
-# 127.0.0.1:3531 and the paste service on 127.0.0.1:8089, in private mount and process namespaces
-# where /dev/ttyS0 is covered. Lines typed here go to the unit: "call [number [name]]", "select".
+# 127.0.0.1:3531 and the paste service on 127.0.0.1:8089, in the sandbox that sandbox.sh makes.
+# Lines typed here go to the unit: "call [number [name]]", "select".
 #   ./start.sh [version:line ...]       e.g. ./start.sh 9.7:1 6.5:5 for two units on one line
 set -e
 root=$(cd "$(dirname "$0")" && pwd)
@@ -16,21 +16,13 @@ setting='<add key="myTech" value="127.0.0.1" />'
 grep -qF "$setting" "$config" || sed -i "s|<appSettings>|<appSettings>$setting|" "$config"
 grep -qF "$setting" "$config"
 exec 3<&0
-exec unshare -mpf --mount-proc bash -c '
+exec "$root/sandbox.sh" bash -c '
   out=$1; shift
-  mount --bind /dev/null /dev/ttyS0
-  if [ -z "$DISPLAY" ]; then
-    : > "$out/display"
-    Xvfb -displayfd 4 -screen 0 1280x1024x24 4>"$out/display" 2>/dev/null &
-    until [ -s "$out/display" ]; do sleep 0.1; done
-    export DISPLAY=:$(cat "$out/display")
-    echo "No display: started Xvfb on $DISPLAY"
-  fi
   socat PTY,link=/dev/ttyUSB0,raw,echo=0 PTY,link="$out/unit0",raw,echo=0 &
   socat PTY,link=/dev/ttyUSB1,raw,echo=0 PIPE &
   socat -u UDP-RECV:3531,bind=127.0.0.1 OPEN:"$out/technician.log",creat,append &
   mono "$out/paste/PasteService.exe" 8089 &
   until [ -e "$out/unit0" ] && [ -e /dev/ttyUSB1 ]; do sleep 0.1; done
   mono "$out/unit/SerialUnit.exe" "$out/unit0" "$@" <&3 &
-  http_proxy=http://127.0.0.1:8089/ PATH="$0:$PATH" LD_PRELOAD="$out/ptyshim.so" mono "$out/program/SerialDiag.exe" || true
-  kill $(jobs -p) 2>/dev/null; wait' "$root/stubs" "$out" "$@"
+  http_proxy=http://127.0.0.1:8089/ PATH="$0:$PATH" LD_PRELOAD="$out/ptyshim.so" mono "$out/program/SerialDiag.exe"
+  ' "$root/stubs" "$out" "$@"

@@ -3,7 +3,7 @@
 '   mono SerialUnit.exe <pseudo-terminal> [version:line ...]     (default one unit, 9.7:1)
 ' From the line: "V" makes every unit send its settings line, "v" its version, a toggle letter sets
 ' that toggle, "R" restores the default toggles, "N...CR" sets the line number (last two characters,
-' hex) and "Z MMDDhhmm CR" sets the clock.
+' hex) and "ZMMDDhhmmCR" sets the clock.
 ' From standard input: "call [number [name]]" reports a call of the first unit, "select" presses its
 ' Line Select button (line +4, after 49 back to 1, settings line sent).
 Imports System.Globalization

@@ -117,11 +117,11 @@ Public Class frmSerialDiag
         Thread.Sleep(50)
     End Sub
     Private Sub matchCallSub(ByVal matchCall As Match)
-        ' DataReceived is raised off the UI thread. Invoke runs this on the UI thread and blocks
-        ' the reader until the row has been added.
+        ' DataReceived is raised off the UI thread. BeginInvoke runs this on the UI thread without
+        ' blocking the reader, so closing the port on the UI thread never waits on a blocked reader.
         If InvokeRequired Then
             Dim x As New matchCallSubCallback(AddressOf matchCallSub)
-            Invoke(x, New Object() {(matchCall)})
+            BeginInvoke(x, New Object() {(matchCall)})
         Else
             dgvLines.Rows.Add()
             ' The grid columns are Ln, IO, S/E, Dur, Status, Ring, Date, Time, Number, Name, so
@@ -153,7 +153,7 @@ Public Class frmSerialDiag
     Private Sub matchSettingsSub(ByVal matchSettings As Match, ByVal version As String)
         If InvokeRequired Then
             Dim x As New matchSettingsSubCallback(AddressOf matchSettingsSub)
-            Invoke(x, New Object() {(matchSettings), (version)})
+            BeginInvoke(x, New Object() {(matchSettings), (version)})
         Else
             ' An uppercase letter disables its upper-row button and enables the lower one.
             ' Lowercase does the reverse, so only the opposite state can be clicked.
@@ -179,14 +179,14 @@ Public Class frmSerialDiag
                 ' Group 13 is exactly two characters, e.g. "05" parses to 5. Anything that is not
                 ' a number throws here.
                 newUnit.lineCount = Integer.Parse(matchSettings.Groups(13).Value)
-                newUnit.version = Double.Parse(version)
+                newUnit.version = Double.Parse(version, System.Globalization.CultureInfo.InvariantCulture)
                 units.Add(newUnit)
                 possibleMultiUnit = True
                 timerMultiUnit.Start()
             Else
                 Dim newUnit As New unit
                 newUnit.lineCount = Integer.Parse(matchSettings.Groups(13).Value)
-                newUnit.version = Double.Parse(version)
+                newUnit.version = Double.Parse(version, System.Globalization.CultureInfo.InvariantCulture)
                 units.Add(newUnit)
             End If
 
@@ -195,26 +195,31 @@ Public Class frmSerialDiag
     Public Sub DataReceivedHandler(ByVal sender As Object, ByVal e As SerialDataReceivedEventArgs)
         Dim sp As SerialPort = CType(sender, SerialPort)
         Dim ln As String = ""
-        Try
-            ' With a 500 ms ReadTimeout a partial line throws. ln then stays empty, only a blank
-            ' line is logged and neither pattern matches.
-            ln = sp.ReadLine
-        Catch ex As Exception
-        End Try
-        UpdateTextBox(ln & vbNewLine)
-        'V9.6 E C X U D A S O B K T L=05 
-        Dim matchSettings As Match = Regex.Match(ln, "V([0-9\.]*) ([Ee])([Cc])([Xx])([Uu])([Dd])([Aa])([Ss])([Oo])([Bb])([Kk])([Tt]) L=(..) ")
-        ' Group numbers are fixed by this pattern: 1 line, 2 I/O, 3 E/S, 4 four-digit duration, 5
-        ' G/B status, 6 and 7 ring, 8 date, 9 time, 10 a 14-character number, 11 a 15-character
-        ' name. matchCallSub reads them by number, so adding a group shifts every later cell.
-        Dim matchCall As Match = Regex.Match(ln, "(\d\d) ([IO]) ([ES]) (\d{4}) ([GB]) (.)(\d) (\d\d/\d\d) (\d\d:\d\d [AP]M) (.{14}) (.{15})")
-        If matchCall.Success Then
-            matchCallSub(matchCall)
-        End If
+        ' One event can bring several lines, as when several units reply together, so each line
+        ' waiting is read. A read that times out ends the loop.
+        Do
+            Try
+                ' With a 500 ms ReadTimeout a partial line throws. ln then stays empty, only a blank
+                ' line is logged and neither pattern matches.
+                ln = sp.ReadLine
+            Catch ex As Exception
+                ln = ""
+            End Try
+            UpdateTextBox(ln & vbNewLine)
+            'V9.6 E C X U D A S O B K T L=05 
+            Dim matchSettings As Match = Regex.Match(ln, "V([0-9\.]*) ([Ee])([Cc])([Xx])([Uu])([Dd])([Aa])([Ss])([Oo])([Bb])([Kk])([Tt]) L=(..) ")
+            ' Group numbers are fixed by this pattern: 1 line, 2 I/O, 3 E/S, 4 four-digit duration, 5
+            ' G/B status, 6 and 7 ring, 8 date, 9 time, 10 a 14-character number, 11 a 15-character
+            ' name. matchCallSub reads them by number, so adding a group shifts every later cell.
+            Dim matchCall As Match = Regex.Match(ln, "(\d\d) ([IO]) ([ES]) (\d{4}) ([GB]) (.)(\d) (\d\d/\d\d) (\d\d:\d\d [AP]M) (.{14}) (.{15})")
+            If matchCall.Success Then
+                matchCallSub(matchCall)
+            End If
 
-        If matchSettings.Success Then
-            matchSettingsSub(matchSettings, matchSettings.Groups(1).Value)
-        End If
+            If matchSettings.Success Then
+                matchSettingsSub(matchSettings, matchSettings.Groups(1).Value)
+            End If
+        Loop While ln <> "" AndAlso sp.IsOpen AndAlso sp.BytesToRead > 0
     End Sub
 
     Private Sub UpdateToggleButton(ByVal toggle As String)
@@ -436,7 +441,7 @@ Public Class frmSerialDiag
         ' If these threads are different, it returns true.
         If Me.tbSerialIO.InvokeRequired Then
             Dim d As New SetTextCallback(AddressOf UpdateTextBox)
-            Me.Invoke(d, New Object() {newText})
+            Me.BeginInvoke(d, New Object() {newText})
         Else
             tbSerialIO.Text &= newText
             ' The caret is moved to the end so the newest data stays in view.
@@ -447,6 +452,7 @@ Public Class frmSerialDiag
     End Sub
 
     Private Sub ToolStripMenuItemSetTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemSetTime.Click
+        If Not connected Then Exit Sub
         Dim d As Date = Now
         Dim st As String
         ' This builds MMDDhhmm with a 24-hour clock. For example, 3 July at 14:05 gives
@@ -488,7 +494,7 @@ Public Class frmSerialDiag
     Private Sub SaveDataLocallyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDataLocallyToolStripMenuItem.Click
         sfdSaveLocal.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
         If sfdSaveLocal.ShowDialog = DialogResult.OK Then
-            Dim output = tbSerialIO.Text.Split(ControlChars.CrLf)
+            Dim output = tbSerialIO.Text.Split({ControlChars.CrLf}, StringSplitOptions.None)
             Using outputStream As New System.IO.StreamWriter(sfdSaveLocal.FileName)
                 For Each str As String In output
                     outputStream.WriteLine(str)
@@ -810,6 +816,7 @@ Public Class frmSerialDiag
 
 
     Private Sub SetDeluxeUnitToBasicToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetDeluxeUnitToBasicToolStripMenuItem.Click
+        If Not connected Then Exit Sub
 
         ' Eleven toggles are sent in the same order as the settings line, each 100 ms apart, and
         ' the toggles are then read back.

@@ -166,6 +166,12 @@ Public Class JobTests
         Send("V9.5 ECXUDASOBKT L=05 ")
         Assert.True(WaitUntil(Function() f.abilities = "Firmware Issue"))
         Assert.False(OnUI(Function() Application.OpenForms.Cast(Of Form).Any(Function(box) box.GetType.Name = "MessageBoxForm")))
+
+        ' Replies that arrive together: the second unit alone would make it "All".
+        f.abilities = "None"
+        Send("V6.5 ECXUDASOBKT L=01 " & vbCrLf & "V9.5 ECXUDASOBKT L=05 ")
+        Assert.True(WaitUntil(Function() f.abilities <> "None"))
+        Assert.Equal("Firmware Issue", f.abilities)
     End Sub
 
     <Fact>
@@ -222,6 +228,11 @@ Public Class JobTests
         Dim sent = Expect(vbCr & "V")
         Assert.Contains(sent, {"Z" & before & vbCr & "V", "Z" & Now.ToString("MMddHHmm") & vbCr & "V"})
         Assert.EndsWith(sent.Substring(0, 10) & " - ", OnUI(Function() f.tbSerialIO.Text))
+
+        ' With no port open there is nothing to send.
+        OnUI(Sub() f.cbComPorts.SelectedIndex = 0)
+        OnUI(Sub() f.ToolStripMenuItemSetTime.PerformClick())
+        Assert.Equal("", Harness.Sent())
     End Sub
 
     <Fact>
@@ -229,6 +240,10 @@ Public Class JobTests
         Ready()
         OnUI(Sub() f.SetDeluxeUnitToBasicToolStripMenuItem.PerformClick())
         Assert.Equal("ECXUDaSObKTV", Expect("TV"))
+
+        OnUI(Sub() f.cbComPorts.SelectedIndex = 0)
+        OnUI(Sub() f.SetDeluxeUnitToBasicToolStripMenuItem.PerformClick())
+        Assert.Equal("", Sent())
     End Sub
 
     Private Function Rows(ByVal window As Loopback) As List(Of String)

@@ -38,6 +38,14 @@ Public Class RuleTests
         Assert.Equal("Firmware Issue", AbilitiesAfter("6.9"))
         Assert.Equal("Firmware Issue", AbilitiesAfter("9.6"))
         Assert.Equal("All", AbilitiesAfter("9.7"))
+
+        ' A PC whose culture writes 9,6 reads the unit's 9.6 all the same.
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal("Firmware Issue", AbilitiesAfter("9.6"))
+        Finally
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = Nothing
+        End Try
     End Sub
 
     <Fact>

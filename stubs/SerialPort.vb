@@ -1,6 +1,6 @@
 ' Stand-in, compiled into SerialDiag only when not building on Windows: fills two gaps of Mono's
-' System.IO.Ports.SerialPort. Mono never raises DataReceived, so a background loop raises it while
-' bytes wait; setting DiscardNull throws NotImplementedException, so it is kept here and applied
+' System.IO.Ports.SerialPort. Mono never raises DataReceived, so a background loop raises it when
+' bytes arrive; setting DiscardNull throws NotImplementedException, so it is kept here and applied
 ' in ReadLine. Mono takes a form as owned by its thread only once its Load has run, so until then
 ' the event waits, as a .NET Invoke would wait for the form's message loop. Being in the root
 ' namespace, it wins over the imported SerialPort in name lookup.
@@ -11,6 +11,7 @@ Public Class SerialPort
     Inherits System.IO.Ports.SerialPort
 
     Private watcher As Thread
+    Private ReadOnly raising As New Object
 
     Public Shadows Event DataReceived As SerialDataReceivedEventHandler
 
@@ -24,17 +25,32 @@ Public Class SerialPort
     End Sub
 
     Private Sub Watch()
+        Dim seen = 0
         Do While IsOpen AndAlso watcher Is Thread.CurrentThread
             Try
                 Dim form = TryCast(DataReceivedEvent?.Target, Control)
-                If BytesToRead > 0 AndAlso (form Is Nothing OrElse form.InvokeRequired) Then
-                    RaiseEvent DataReceived(Me, Nothing)
+                If form Is Nothing OrElse form.InvokeRequired Then
+                    Dim waiting = BytesToRead
+                    If waiting > seen Then ThreadPool.QueueUserWorkItem(AddressOf Raise)
+                    seen = waiting
                 End If
                 Thread.Sleep(10)
             Catch ex As InvalidOperationException
                 ' The port was closed while the loop was reading it.
             End Try
         Loop
+    End Sub
+
+    ' As in .NET, one event at a time, and only while bytes wait when its turn comes.
+    Private Sub Raise(ByVal state As Object)
+        SyncLock raising
+            Dim waiting = False
+            Try
+                waiting = IsOpen AndAlso BytesToRead > 0
+            Catch ex As InvalidOperationException
+            End Try
+            If waiting Then RaiseEvent DataReceived(Me, Nothing)
+        End SyncLock
     End Sub
 
     Public Shadows Function ReadLine() As String

@@ -11,7 +11,7 @@ Public Class SerialPort
     Inherits System.IO.Ports.SerialPort
 
     Private watcher As Thread
-    Private ReadOnly raising As New Object
+    Private ReadOnly arrived As New AutoResetEvent(False)
 
     Public Shadows Event DataReceived As SerialDataReceivedEventHandler
 
@@ -22,6 +22,8 @@ Public Class SerialPort
         watcher = New Thread(AddressOf Watch)
         watcher.IsBackground = True
         watcher.Start()
+        Dim raiser As New Thread(AddressOf Raise) With {.IsBackground = True}
+        raiser.Start(watcher)
     End Sub
 
     Private Sub Watch()
@@ -31,7 +33,7 @@ Public Class SerialPort
                 Dim form = TryCast(DataReceivedEvent?.Target, Control)
                 If form Is Nothing OrElse form.InvokeRequired Then
                     Dim waiting = BytesToRead
-                    If waiting > seen Then ThreadPool.QueueUserWorkItem(AddressOf Raise)
+                    If waiting > seen Then arrived.Set()
                     seen = waiting
                 End If
                 Thread.Sleep(10)
@@ -41,16 +43,15 @@ Public Class SerialPort
         Loop
     End Sub
 
-    ' As in .NET, one event at a time, and only while bytes wait when its turn comes.
-    Private Sub Raise(ByVal state As Object)
-        SyncLock raising
-            Dim waiting = False
+    ' As in .NET, events come one at a time, each only while bytes wait when its turn comes.
+    Private Sub Raise(ByVal owner As Object)
+        Do While IsOpen AndAlso watcher Is owner
             Try
-                waiting = IsOpen AndAlso BytesToRead > 0
+                If arrived.WaitOne(100) AndAlso BytesToRead > 0 Then RaiseEvent DataReceived(Me, Nothing)
             Catch ex As InvalidOperationException
+                ' The port was closed while the loop was reading it.
             End Try
-            If waiting Then RaiseEvent DataReceived(Me, Nothing)
-        End SyncLock
+        Loop
     End Sub
 
     Public Shadows Function ReadLine() As String

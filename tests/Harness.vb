@@ -170,12 +170,12 @@ Friend Module Harness
         Form.BeginInvoke(Sub() GetType(frmSerialDiag).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(program, {program, EventArgs.Empty}))
     End Sub
 
-    ''' <summary>Puts a command of that name first on PATH that writes its arguments to a file, returned.</summary>
+    ''' <summary>Puts a command of that name first on PATH that writes its arguments to a file, returned, which appears whole.</summary>
     Public Function FakeCommand(ByVal name As String) As String
         Dim bin = Path.Combine(Folder, "bin")
         Directory.CreateDirectory(bin)
         Dim script = Path.Combine(bin, name)
-        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$@"" > """ & script & ".args""" & vbLf)
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$@"" > """ & script & ".part"" && mv """ & script & ".part"" """ & script & ".args""" & vbLf)
         Process.Start("chmod", "+x " & script).WaitForExit()
         File.Delete(script & ".args")
         Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))

@@ -309,7 +309,7 @@ Public Class JobTests
     Public Sub Job19_HelpManualOpensTheManualBesideTheProgram()
         Dim started = FakeCommand("xchm")
         OnUI(Sub() f.HelpManualToolStripMenuItem.PerformClick())
-        Assert.True(WaitUntil(Function() File.Exists(started) AndAlso File.ReadAllText(started) <> ""))
+        Assert.True(WaitUntil(Function() File.Exists(started)))
         Assert.Equal(Application.StartupPath & "/Resources/serial_loop_help.chm", File.ReadAllText(started).Trim)
         ' Under the test runner the start-up path is the runner's: the build puts the manual beside the program.
         Assert.True(File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources", "serial_loop_help.chm")))

@@ -8,10 +8,10 @@ Public Class LineCount
 
     Sub comPort_DataReceived(ByVal data As String)
         ' look for verison line with last valid line at time of reset
-        Dim match As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(data, "V([0-9\.]*) ([Ee])([Cc])([Xx])([Uu])([Dd])([Aa])([Ss])([Oo])([Bb])([Kk])([Tt]) L=(..) ")
+        Dim match As Match = Regex.Match(data, "V([0-9\.]*) ([Ee])([Cc])([Xx])([Uu])([Dd])([Aa])([Ss])([Oo])([Bb])([Kk])([Tt]) L=(..) ")
         If match.Success Then
             ' Group 13 is the two characters after "L=", e.g. "07".
-            UpdateTextBox(match.Groups(13).Value.ToString())
+            UpdateTextBox(match.Groups(13).Value)
         End If
     End Sub
 

@@ -42,7 +42,7 @@ Public Class frmSerialDiag
     Public unavailablePorts As New List(Of String)
     Public udpRepeatCode As String = "none"
     Private Sub frmSerialDiag_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Text = "Serial Loop II (" & Application.ProductVersion.ToString & ")" 'Updates the form (upper left hand corner) to the current program version
+        Me.Text = "Serial Loop II (" & Application.ProductVersion & ")" 'Updates the form (upper left hand corner) to the current program version
 
         timerRepeater.Start() 'begin searching for clients
         ToolStripComboBox1.SelectedIndex = 0 'default selection for combobox is 1 which equates to line count 1.
@@ -121,7 +121,7 @@ Public Class frmSerialDiag
         ' blocking the reader, so closing the port on the UI thread never waits on a blocked reader.
         If InvokeRequired Then
             Dim x As New matchCallSubCallback(AddressOf matchCallSub)
-            BeginInvoke(x, New Object() {(matchCall)})
+            BeginInvoke(x, New Object() {matchCall})
         Else
             dgvLines.Rows.Add()
             ' The grid columns are Ln, IO, S/E, Dur, Status, Ring, Date, Time, Number, Name, so
@@ -139,7 +139,7 @@ Public Class frmSerialDiag
                 .Cells(3).Value = matchCall.Groups(4).Value
 
                 ' Dur Ring.cadence
-                .Cells(5).Value = matchCall.Groups(6).Value.ToString & matchCall.Groups(7).Value.ToString
+                .Cells(5).Value = matchCall.Groups(6).Value & matchCall.Groups(7).Value
 
                 ' Date Time Numder Name
                 .Cells(6).Value = matchCall.Groups(8).Value
@@ -153,7 +153,7 @@ Public Class frmSerialDiag
     Private Sub matchSettingsSub(ByVal matchSettings As Match, ByVal version As String)
         If InvokeRequired Then
             Dim x As New matchSettingsSubCallback(AddressOf matchSettingsSub)
-            BeginInvoke(x, New Object() {(matchSettings), (version)})
+            BeginInvoke(x, New Object() {matchSettings, version})
         Else
             ' An uppercase letter disables its upper-row button and enables the lower one.
             ' Lowercase does the reverse, so only the opposite state can be clicked.
@@ -394,7 +394,7 @@ Public Class frmSerialDiag
     End Sub
 
     Private Sub timerGUI_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerGUI.Tick
-        If CBool(comPort.IsConnected) Then
+        If comPort.IsConnected Then
             ToolStripStatusCom.Text = comPort.Name + " Connected OK"
         End If
     End Sub

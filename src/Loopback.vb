@@ -4,7 +4,7 @@ Public Class Loopback
 
     Private Sub Loopback_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Moves the form left by 163, about half the later widening, so it stays near center.
-        Me.Location = New Point((Me.Location.X) - 163, Me.Location.Y)
+        Me.Location = New Point(Me.Location.X - 163, Me.Location.Y)
 
         If frmSerialDiag.cbComPorts.SelectedIndex <> 0 Then
             'This reset to 0 avoids possible "same as is checked" conflicts
@@ -20,24 +20,24 @@ Public Class Loopback
 
         'Populate the Com port table
         Dim List_of_Ports As Dictionary(Of String, Integer) = comPort.Scan()
-        ' Cleared before the loop so the list holds only ports found busy in this scan. Only codes
-        ' 0 and 3 are added.
+        ' Cleared before the loop so the list holds only ports found busy in this scan. Only IN_USE
+        ' and ACCESS_DENIED are added.
         frmSerialDiag.unavailablePorts.Clear()
 
-        For Each port As System.Collections.Generic.KeyValuePair(Of String, Integer) In List_of_Ports
-            ' Any code outside 0 to 4 shows "Unknown Error" and is not marked unavailable.
+        For Each port As KeyValuePair(Of String, Integer) In List_of_Ports
+            ' Any code outside PortStatus shows "Unknown Error" and is not marked unavailable.
             Select Case port.Value
-                Case 4
+                Case PortStatus.WCPROTOCOL
                     dgvComList.Rows.Add(port.Key, "CalleRio.com Unit Detected")
-                Case 0
+                Case PortStatus.IN_USE
                     dgvComList.Rows.Add(port.Key, "Another Program using Port")
                     frmSerialDiag.unavailablePorts.Add(port.Key)
-                Case 2
+                Case PortStatus.LOOPBACK
                     dgvComList.Rows.Add(port.Key, "Loopback Jumper Detected")
-                Case 3
+                Case PortStatus.ACCESS_DENIED
                     dgvComList.Rows.Add(port.Key, "Modem Detected")
                     frmSerialDiag.unavailablePorts.Add(port.Key)
-                Case 1
+                Case PortStatus.AVAILABLE
                     dgvComList.Rows.Add(port.Key, "Port Available")
                 Case Else
                     dgvComList.Rows.Add(port.Key, "Unknown Error")

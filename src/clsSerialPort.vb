@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 Imports System.Threading
 
 ''' <summary>
-''' The codes are the ones Loopback.Scan_ports shows: 0 and 3 mark a port unavailable.
+''' The codes are the ones Loopback.Scan_ports shows: IN_USE and ACCESS_DENIED mark a port unavailable.
 ''' </summary>
 Public Enum PortStatus
     IN_USE = 0
